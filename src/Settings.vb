@@ -199,10 +199,11 @@ Public Class Settings
                         g.Dispose()
                     End If
 
-                    ' The clipboard gets the image before the file step, so it is copied even when
-                    ' the overwrite is declined.
+                    ' The clipboard gets a copy of the image before the file step, so it is copied
+                    ' even when the overwrite is declined. It is a copy because img is disposed below,
+                    ' and a clipboard that keeps the object it is given (Mono's) would hold a dead one.
                     If CBCopyCheck.CheckState = CheckState.Checked Then
-                        Clipboard.SetImage(img)
+                        Clipboard.SetImage(New Bitmap(img))
                     End If
 
                     If System.IO.File.Exists(path) = False Then
@@ -303,7 +304,7 @@ Public Class Settings
                     End If
 
                     If CBCopyCheck.CheckState = CheckState.Checked Then
-                        Clipboard.SetImage(img)
+                        Clipboard.SetImage(New Bitmap(img))
                     End If
 
                     If System.IO.File.Exists(path) = False Then
@@ -397,8 +398,8 @@ Public Class Settings
 
             ' getSavePath runs before the capture in WndProc, so this message box and the folder
             ' dialog are closed before the screen is copied. The path is built as
-            ' DefaultFolderPath \ expanded folder pattern \ expanded file pattern, plus the
-            ' extension.
+            ' DefaultFolderPath, expanded folder pattern and expanded file pattern, joined with the
+            ' platform's path separator, plus the extension.
             MsgBox(My.Resources.MsgBoxRes.MsgBoxNotFolderPath, MsgBoxStyle.Critical)
             Dim ret As DialogResult = FolderBrowserDialog1.ShowDialog()
             If ret = System.Windows.Forms.DialogResult.OK Then
@@ -407,7 +408,7 @@ Public Class Settings
         End If
 
         'フォルダはない場合は、作成する。
-        Dim path As String = DefaultFolderPath.Text & "\" & ReplaceFolderName(DefaultFolderName.Text)
+        Dim path As String = DefaultFolderPath.Text & System.IO.Path.DirectorySeparatorChar & ReplaceFolderName(DefaultFolderName.Text)
         If System.IO.Directory.Exists(path) = False Then
             ' CreateDirectory also creates every missing parent. If the folder dialog above was
             ' cancelled, the missing DefaultFolderPath is created here together with the
@@ -424,7 +425,7 @@ Public Class Settings
 
         'ファイル名決定
         Dim filename As String = ReplaceFileName(DefaultFileAddString.Text)
-        path = path & "\" & filename
+        path = path & System.IO.Path.DirectorySeparatorChar & filename
 
 
         '拡張子を設定する

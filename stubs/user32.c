@@ -143,9 +143,10 @@ void *GetForegroundWindow(void)
         /* With PointerRoot the keys go to the window under the pointer. */
         if (focus == PointerRoot)
             XQueryPointer(dpy, DefaultRootWindow(dpy), &root, &focus, &x, &y, &x, &y, &mask);
-        if (focus == DefaultRootWindow(dpy))
-            focus = None;
-        while (focus != None && XQueryTree(dpy, focus, &root, &parent, &children, &n)) {
+        /* Over no window it is the desktop, which is the root window here. */
+        if (focus == None)
+            focus = DefaultRootWindow(dpy);
+        while (focus != DefaultRootWindow(dpy) && XQueryTree(dpy, focus, &root, &parent, &children, &n)) {
             if (children)
                 XFree(children);
             if (parent == root)

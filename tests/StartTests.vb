@@ -26,7 +26,7 @@ Public Class StartTests
         Dim g As Settings = UI.Start()
         Assert.Equal("5", g.SaveSeq.Text)
         Assert.False(g.GroupBox1.Enabled)
-        UI.Press("Print")
+        UI.Press("key Print")
         UI.Pump(Function() g.SaveSeq.Text = "6")
         UI.Finish(g)
     End Sub

@@ -3,7 +3,7 @@ Imports Microsoft.Win32
 
 ''' <summary>
 ''' Drives the program as a user would: the settings form started as main starts it, keys pressed
-''' with xdotool, message boxes answered with a button.
+''' with xdotool, message boxes and the folder dialog answered with their buttons.
 ''' </summary>
 Module UI
 
@@ -35,20 +35,21 @@ Module UI
     End Sub
 
     Sub Press(keys As String)
-        Process.Start("xdotool", "key " & keys).WaitForExit()
+        Process.Start("xdotool", keys).WaitForExit()
     End Sub
 
-    ''' <summary>Runs the action, answers the message box that it shows, and returns the box's text.</summary>
-    Function Answer(action As Action, result As DialogResult) As String
-        Dim text As String = Nothing
+    ''' <summary>
+    ''' Runs the action; when a form whose type has the given name opens meanwhile, hands it to the
+    ''' handler once.
+    ''' </summary>
+    Sub OnForm(typeName As String, handler As Action(Of Form), action As Action)
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick,
             Sub()
-                For Each box As Form In Application.OpenForms
-                    If box.GetType().Name = "MessageBoxForm" Then
+                For Each shown As Form In Application.OpenForms
+                    If shown.GetType().Name = typeName AndAlso shown.Visible Then
                         timer.Stop()
-                        text = box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)
-                        box.DialogResult = result
+                        handler(shown)
                         Exit For
                     End If
                 Next
@@ -56,7 +57,37 @@ Module UI
         timer.Start()
         action()
         timer.Dispose()
+    End Sub
+
+    ''' <summary>Runs the action, answers the message box that it shows, and returns the box's text.</summary>
+    Function Answer(action As Action, result As DialogResult, Optional whileShown As Action = Nothing) As String
+        Dim text As String = Nothing
+        OnForm("MessageBoxForm",
+            Sub(box)
+                text = box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)
+                If whileShown IsNot Nothing Then whileShown()
+                box.DialogResult = result
+            End Sub, action)
         Return text
+    End Function
+
+    ''' <summary>Opens the folder dialog's tree down to the folder, selects it and presses OK.</summary>
+    Sub PickFolder(dialog As Form, folder As String)
+        Dim tree As TreeView = Find(Of TreeView)(dialog).First()
+        Dim node As TreeNode = tree.Nodes(0)
+        Dim realPath As Func(Of TreeNode, String) =
+            Function(n) n.GetType().GetProperty("RealPath", BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(n)
+        Do Until realPath(node) = folder
+            node.Expand()
+            node = node.Nodes.Cast(Of TreeNode).First(
+                Function(n) realPath(n) = folder OrElse folder.StartsWith(realPath(n).TrimEnd("/"c) & "/"))
+        Loop
+        tree.SelectedNode = node
+        Find(Of Button)(dialog).First(Function(b) b.Text = "OK").PerformClick()
+    End Sub
+
+    Function Find(Of T As Control)(parent As Control) As IEnumerable(Of T)
+        Return parent.Controls.OfType(Of T)().Concat(parent.Controls.Cast(Of Control).SelectMany(Function(c) Find(Of T)(c)))
     End Function
 
 End Module
