@@ -52,6 +52,8 @@ static void *event_loop(void *unused)
             XNextEvent(dpy, &ev);
             if (ev.type != KeyPress)
                 continue;
+            /* End the grab at once, so that the releases of the keys reach the focused window. */
+            XUngrabKeyboard(dpy, ev.xkey.time);
             for (i = 0; i < hotkey_count; i++)
                 if (hotkeys[i].code == ev.xkey.keycode && hotkeys[i].mods == (ev.xkey.state & MOD_MASK))
                     post_hotkey(hotkeys[i].hwnd, hotkeys[i].id);

@@ -23,6 +23,9 @@ Module UI
         ' Mono's finalizer would otherwise reach the X display after it is gone.
         f.NotifyIcon1.Dispose()
         f.Dispose()
+        ' The X focus that xdotool gave a window goes nowhere when it closes (no window manager
+        ' here), and every key with it, so the root window takes it back.
+        Press("search --maxdepth 0 --name """" windowfocus")
     End Sub
 
     Sub Pump(done As Func(Of Boolean), Optional seconds As Integer = 10)
