@@ -46,12 +46,13 @@ Public Class SettingsTests
         UI.Pump(Function() box.Text = text)
     End Sub
 
-    ''' <summary>Presses the keys in turn and returns how many captures they made.</summary>
+    ''' <summary>Presses the keys in turn, waits for a capture and returns how many they made.</summary>
     Private Function Captures(ParamArray keys As String()) As Integer
         Dim before As Integer = Integer.Parse(f.SaveSeq.Text)
         For Each k As String In keys
             UI.Press("key " & k)
         Next
+        UI.Pump(Function() Integer.Parse(f.SaveSeq.Text) <> before)
         Wait()
         Return Integer.Parse(f.SaveSeq.Text) - before
     End Function
