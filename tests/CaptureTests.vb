@@ -23,12 +23,6 @@ Public Class CaptureTests
         Return IO.Path.Combine(folder, subfolder, "shot" & number & ext)
     End Function
 
-    Private Sub Capture(keys As String)
-        Dim before As String = f.SaveSeq.Text
-        UI.Press("key " & keys)
-        UI.Pump(Function() f.SaveSeq.Text <> before)
-    End Sub
-
     Private Function StoredSeq() As String
         Return Registry.CurrentUser.OpenSubKey("Software\FreeScreenshot").GetValue("LastSeq")
     End Function
@@ -41,7 +35,7 @@ Public Class CaptureTests
         Dim formats = {("PNG", ".png", ImageFormat.Png), ("BMP", ".bmp", ImageFormat.Bmp), ("JPEG", ".jpg", ImageFormat.Jpeg)}
         For i As Integer = 0 To 2
             f.DefaultImageType.Text = formats(i).Item1
-            Capture("Print")
+            UI.Capture(f, "Print")
             Using img As Image = Image.FromFile(Shot(day, (i + 1).ToString("0000"), formats(i).Item2))
                 Assert.Equal(formats(i).Item3.Guid, img.RawFormat.Guid)
                 Assert.Equal(Screen.PrimaryScreen.Bounds.Size, img.Size)
@@ -60,7 +54,7 @@ Public Class CaptureTests
         IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(first))
         IO.File.WriteAllText(first, "old")
         Dim iconColor As Color
-        Dim text As String = UI.Answer(Sub() Capture("Print"), DialogResult.Yes,
+        Dim text As String = UI.Answer(Sub() UI.Capture(f, "Print"), DialogResult.Yes,
                                        Sub() iconColor = f.NotifyIcon1.Icon.ToBitmap().GetPixel(8, 8))
         Assert.Equal(FreeScreenshotWin.My.Resources.MsgBoxRes.MsgBoxOverwrite1 & vbCrLf & FreeScreenshotWin.My.Resources.MsgBoxRes.MsgBoxOverwrite2, text)
         Assert.Equal(FreeScreenshotWin.My.Resources.FreePrtScShot.ToBitmap().GetPixel(8, 8), iconColor)
@@ -73,14 +67,14 @@ Public Class CaptureTests
 
         Dim second As String = Shot("s", "0001", ".png")
         IO.File.WriteAllText(second, "old")
-        Assert.NotNull(UI.Answer(Sub() Capture("Print"), DialogResult.No))
+        Assert.NotNull(UI.Answer(Sub() UI.Capture(f, "Print"), DialogResult.No))
         Assert.Equal("old", IO.File.ReadAllText(second))
         Assert.Equal("2", StoredSeq())
 
         f.OverwriteFlag.Checked = False
         Dim third As String = Shot("s", "0002", ".png")
         IO.File.WriteAllText(third, "old")
-        Assert.Null(UI.Answer(Sub() Capture("Print"), DialogResult.No))
+        Assert.Null(UI.Answer(Sub() UI.Capture(f, "Print"), DialogResult.No))
         Assert.NotEqual("old", IO.File.ReadAllText(third))
         Assert.Equal("3", StoredSeq())
     End Sub
@@ -90,8 +84,8 @@ Public Class CaptureTests
     Public Sub AutoNumberRestartsInNewFolder()
         Setup("auto", "5")
         f.AutoNumber.Checked = True
-        Capture("Print")
-        Capture("Print")
+        UI.Capture(f, "Print")
+        UI.Capture(f, "Print")
         Assert.True(IO.File.Exists(Shot("auto", "0001", ".png")))
         Assert.True(IO.File.Exists(Shot("auto", "0002", ".png")))
         Assert.Equal("3", f.SaveSeq.Text)
@@ -103,11 +97,11 @@ Public Class CaptureTests
         Setup("c", "1")
         UI.Press("mousemove 300 300")
         Clipboard.Clear()
-        Capture("Print")
+        UI.Capture(f, "Print")
         Assert.False(Clipboard.ContainsImage())
         f.CBCopyCheck.Checked = True
         f.CBIncCursor.Checked = True
-        Capture("Print")
+        UI.Capture(f, "Print")
         ' Mono's clipboard hands no image back in-process; asking for it must still not fail.
         Assert.True(Clipboard.ContainsImage())
         Clipboard.GetImage()
@@ -137,7 +131,7 @@ Public Class CaptureTests
             UI.Pump(Function() Settings.CaptureScreen().GetPixel(105, 125).ToArgb() = Color.Magenta.ToArgb())
             UI.Press("mousemove 250 220")
             UI.Press("windowfocus --sync " & target.Handle.ToString())
-            Capture("alt+Print")
+            UI.Capture(f, "alt+Print")
         End Using
         Using img As New Bitmap(Shot("w", "0001", ".png"))
             Assert.Equal(New Size(300, 200), img.Size)
@@ -152,10 +146,10 @@ Public Class CaptureTests
     Public Sub BalloonWhenOn()
         Setup("n", "1")
         f.DefaultNotifFlag.Checked = False
-        Capture("Print")
+        UI.Capture(f, "Print")
         Assert.Equal(ToolTipIcon.None, f.NotifyIcon1.BalloonTipIcon)
         f.DefaultNotifFlag.Checked = True
-        Capture("Print")
+        UI.Capture(f, "Print")
         Assert.Equal(ToolTipIcon.Info, f.NotifyIcon1.BalloonTipIcon)
     End Sub
 
@@ -168,7 +162,7 @@ Public Class CaptureTests
         Dim other As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
         IO.Directory.CreateDirectory(other)
         Dim text As String = UI.Answer(
-            Sub() UI.OnForm("DialogForm", Sub(d) UI.PickFolder(d, other), Sub() Capture("Print")), DialogResult.OK)
+            Sub() UI.OnForm("DialogForm", Sub(d) UI.PickFolder(d, other), Sub() UI.Capture(f, "Print")), DialogResult.OK)
         Assert.Equal(FreeScreenshotWin.My.Resources.MsgBoxRes.MsgBoxNotFolderPath, text)
         Assert.Equal(other, f.DefaultFolderPath.Text)
         Assert.True(IO.File.Exists(IO.Path.Combine(other, "m", "shot0001.png")))

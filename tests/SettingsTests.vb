@@ -49,10 +49,7 @@ Public Class SettingsTests
     ''' <summary>Presses the keys in turn, waits for a capture and returns how many they made.</summary>
     Private Function Captures(ParamArray keys As String()) As Integer
         Dim before As Integer = Integer.Parse(f.SaveSeq.Text)
-        For Each k As String In keys
-            UI.Press("key " & k)
-        Next
-        UI.Pump(Function() Integer.Parse(f.SaveSeq.Text) <> before)
+        UI.Capture(f, keys)
         Wait()
         Return Integer.Parse(f.SaveSeq.Text) - before
     End Function

@@ -26,8 +26,8 @@ Public Class StartTests
         Dim g As Settings = UI.Start()
         Assert.Equal("5", g.SaveSeq.Text)
         Assert.False(g.GroupBox1.Enabled)
-        UI.Press("key Print")
-        UI.Pump(Function() g.SaveSeq.Text = "6")
+        UI.Capture(g, "Print")
+        Assert.Equal("6", g.SaveSeq.Text)
         UI.Finish(g)
     End Sub
 

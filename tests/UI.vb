@@ -41,6 +41,15 @@ Module UI
         Process.Start("xdotool", keys).WaitForExit()
     End Sub
 
+    ''' <summary>Presses the keys in turn and waits until a capture has moved the form's counter.</summary>
+    Sub Capture(f As Settings, ParamArray keys As String())
+        Dim before As String = f.SaveSeq.Text
+        For Each k As String In keys
+            Press("key " & k)
+        Next
+        Pump(Function() f.SaveSeq.Text <> before)
+    End Sub
+
     ''' <summary>
     ''' Runs the action; when a form whose type has the given name opens meanwhile, hands it to the
     ''' handler once.
