@@ -84,7 +84,8 @@ Public Class Settings
 
     ''' <summary>
     ''' Unregister, free the atoms, then save. SaveRegistry writes whatever the fields hold at this
-    ''' moment, including edits not accepted.
+    ''' moment, including edits not accepted. The tray icon is disposed before Application.Exit, since
+    ''' disposing the form does not always dispose it, and an icon left alive keeps the process running.
     ''' </summary>
     Private Sub ExitMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitMenu.Click
         '終了時にホットキー取り消し
@@ -100,6 +101,8 @@ Public Class Settings
         GlobalDeleteAtom(hotkeyID4)
         '設定を保存する
         SaveRegistry()
+        'タスクトレイのアイコンを破棄する
+        NotifyIcon1.Dispose()
 
         Application.Exit()
     End Sub

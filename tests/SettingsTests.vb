@@ -235,8 +235,12 @@ Public Class SettingsTests
             f.NotifyIcon1, {New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0)})
         Assert.True(f.Visible)
         f.DefaultFolderName.Text = "unsaved"
+        ' A tray icon left undisposed keeps the process from ending.
+        Dim iconGone As Boolean = False
+        AddHandler f.NotifyIcon1.Disposed, Sub() iconGone = True
         f.ExitMenu.PerformClick()
         UI.Pump(Function() f.IsDisposed)
+        Assert.True(iconGone)
         Assert.Equal("unsaved", Stored("DefaultFolderName"))
         f = UI.Start()
         Assert.Equal(1, Captures("Print"))
