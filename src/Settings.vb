@@ -35,7 +35,7 @@ Public Class Settings
     Private hotkeyID3 As Short         ' ホットキーID(フォルダ名編集)
     Private hotkeyID4 As Short         ' ホットキーID(ファイル名編集)
     ''' <summary>
-    ''' Set to 1 by HotkeyChgBtn or by missing settings, and back to 0 by OK, Accept or Cancel.
+    ''' Set to 1 by HotkeyChgBtn or by missing settings, and back to 0 by OK, Accept, Cancel or a close.
     ''' While it is 1 the four hotkeys are not registered.
     ''' </summary>
     Private hotkeyChgFlg As Integer = 0          '   キー変更実行中 0:変更していない 1:変更中
@@ -119,7 +119,8 @@ Public Class Settings
         If e.CloseReason = CloseReason.UserClosing Then
             e.Cancel = True
             '設定画面の時に閉じられたら、レジストリのを、再チェックする
-            LoadRegistry()
+            ' Cancel also registers the hotkeys again when change mode or a first start left them off.
+            CancelBtn_Click(sender, e)
             '設定画面のフォームを不可視化する
             Me.Visible = False
             Me.WindowState = FormWindowState.Minimized
@@ -211,7 +212,7 @@ Public Class Settings
 
                     If System.IO.File.Exists(path) = False Then
                         img.Save(path, imgtype)
-                        SaveSeq.Text = Integer.Parse(SaveSeq.Text) + 1
+                        SaveSeq.Text = Val(SaveSeq.Text) + 1
                         img.Dispose()
                         ' Balloon and sound are exclusive: the sound plays only when balloon
                         ' notices are off.
@@ -240,10 +241,10 @@ Public Class Settings
                                     ' grows by one: 9998 becomes 9999, and 9999 becomes 1. Only
                                     ' the branches for an existing file apply this wrap; the
                                     ' new-file branch just adds one.
-                                    If CDbl(SaveSeq.Text) >= 9999 Then
+                                    If Val(SaveSeq.Text) >= 9999 Then
                                         SaveSeq.Text = 1
                                     Else
-                                        SaveSeq.Text = Integer.Parse(SaveSeq.Text) + 1
+                                        SaveSeq.Text = Val(SaveSeq.Text) + 1
                                     End If
                                     img.Dispose()
                                     If DefaultNotifFlag.CheckState = CheckState.Checked Then
@@ -255,20 +256,20 @@ Public Class Settings
                                         Media.SystemSounds.Hand.Play()
                                     End If
                                 Case MsgBoxResult.No
-                                    If CDbl(SaveSeq.Text) >= 9999 Then
+                                    If Val(SaveSeq.Text) >= 9999 Then
                                         SaveSeq.Text = 1
                                     Else
-                                        SaveSeq.Text = Integer.Parse(SaveSeq.Text) + 1
+                                        SaveSeq.Text = Val(SaveSeq.Text) + 1
                                     End If
                                     img.Dispose()
                             End Select
                         Else
                             '上書き確認を実施しない場合
                             img.Save(path, imgtype)
-                            If CDbl(SaveSeq.Text) >= 9999 Then
+                            If Val(SaveSeq.Text) >= 9999 Then
                                 SaveSeq.Text = 1
                             Else
-                                SaveSeq.Text = Integer.Parse(SaveSeq.Text) + 1
+                                SaveSeq.Text = Val(SaveSeq.Text) + 1
                             End If
                             img.Dispose()
                             If DefaultNotifFlag.CheckState = CheckState.Checked Then
@@ -312,7 +313,7 @@ Public Class Settings
 
                     If System.IO.File.Exists(path) = False Then
                         img.Save(path, imgtype)
-                        SaveSeq.Text = Integer.Parse(SaveSeq.Text) + 1
+                        SaveSeq.Text = Val(SaveSeq.Text) + 1
                         img.Dispose()
                         If DefaultNotifFlag.CheckState = CheckState.Checked Then
                             NotifyIcon1.BalloonTipIcon = System.Windows.Forms.ToolTipIcon.Info
@@ -333,10 +334,10 @@ Public Class Settings
                             Select Case r
                                 Case MsgBoxResult.Yes
                                     img.Save(path, imgtype)
-                                    If CDbl(SaveSeq.Text) >= 9999 Then
+                                    If Val(SaveSeq.Text) >= 9999 Then
                                         SaveSeq.Text = 1
                                     Else
-                                        SaveSeq.Text = Integer.Parse(SaveSeq.Text) + 1
+                                        SaveSeq.Text = Val(SaveSeq.Text) + 1
                                     End If
                                     img.Dispose()
                                     If DefaultNotifFlag.CheckState = CheckState.Checked Then
@@ -348,10 +349,10 @@ Public Class Settings
                                         Media.SystemSounds.Hand.Play()
                                     End If
                                 Case MsgBoxResult.No
-                                    If CDbl(SaveSeq.Text) >= 9999 Then
+                                    If Val(SaveSeq.Text) >= 9999 Then
                                         SaveSeq.Text = 1
                                     Else
-                                        SaveSeq.Text = Integer.Parse(SaveSeq.Text) + 1
+                                        SaveSeq.Text = Val(SaveSeq.Text) + 1
                                     End If
                                     img.Dispose()
                             End Select
@@ -359,10 +360,10 @@ Public Class Settings
                             '上書き確認を実施しない場合
                             'すでに存在する場合の処理  
                             img.Save(path, imgtype)
-                            If CDbl(SaveSeq.Text) >= 9999 Then
+                            If Val(SaveSeq.Text) >= 9999 Then
                                 SaveSeq.Text = 1
                             Else
-                                SaveSeq.Text = Integer.Parse(SaveSeq.Text) + 1
+                                SaveSeq.Text = Val(SaveSeq.Text) + 1
                             End If
                             img.Dispose()
                             If DefaultNotifFlag.CheckState = CheckState.Checked Then
@@ -434,7 +435,7 @@ Public Class Settings
         '拡張子を設定する
         Select Case DefaultImageType.Text
             ' The extension follows the combo text. The same text picks the encoder in WndProc, so
-            ' both Select blocks must list the same entries.
+            ' both Select blocks must list the same entries; other text keeps PNG in both.
             Case "PNG"
                 path = path & ".png"
                 getSavePath = path
@@ -446,7 +447,7 @@ Public Class Settings
                 path = path & ".jpg"
                 getSavePath = path
             Case Else
-                getSavePath = False
+                getSavePath = path & ".png"
         End Select
     End Function
 
@@ -939,7 +940,7 @@ Public Class Settings
             'ホットキー変更中にする
             hotkeyChgFlg = 1
             ' The window is shown normally so the defaults can be confirmed. No hotkey works until
-            ' OK or Accept is pressed.
+            ' OK, Accept, Cancel or the close box registers them.
             Me.WindowState = FormWindowState.Normal
             Return 1
         End Try
@@ -1093,11 +1094,13 @@ Public Class Settings
     End Function
 
     ''' <summary>
-    ''' Writes only LastSeq and is called after each capture.
+    ''' Writes only LastSeq and is called after each capture. Before the first save there is no key,
+    ''' and none is made: a key holding only LastSeq would read back as stored settings of "0".
     ''' </summary>
     Public Function SaveSeqReg() As Integer
         ' レジストリキーを開く
-        Dim rkSave As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\FreeScreenshot")
+        Dim rkSave As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\FreeScreenshot", True)
+        If rkSave Is Nothing Then Return 0
         '前回終了時シーケンス
         rkSave.SetValue("LastSeq", SaveSeq.Text)
         ' レジストリキーを閉じる
@@ -1123,9 +1126,9 @@ Public Class Settings
         filename = filename.Replace("%m", nowDate.ToString("mm"))
         filename = filename.Replace("%s", nowDate.ToString("ss"))
         ' Exactly four hashes are replaced by the counter padded to four digits: SaveSeq 7 gives
-        ' "0007", and 10000 gives "10000". Integer.Parse throws on an empty or non-numeric
-        ' SaveSeq.
-        filename = filename.Replace("####", String.Format("{0:D4}", Integer.Parse(SaveSeq.Text)))
+        ' "0007", and 10000 gives "10000". An empty SaveSeq counts as 0, as in the increments in
+        ' WndProc.
+        filename = filename.Replace("####", String.Format("{0:D4}", CInt(Val(SaveSeq.Text))))
         If DefaultAddFolderName.CheckState = CheckState.Checked Then
 
             ' With DefaultAddFolderName checked, the expanded folder pattern is put in front with
@@ -1465,7 +1468,7 @@ Public Class Settings
     ''' <summary>
     ''' Entering change mode unregisters all four hotkeys first. Pressing a combination inside a
     ''' CustomHotKey box then reaches the box as a normal key event instead of firing a capture. The
-    ''' hotkeys stay unregistered until OK, Accept or Cancel registers them again.
+    ''' hotkeys stay unregistered until OK, Accept, Cancel or the close box registers them again.
     ''' </summary>
     Private Sub HotkeyChgBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HotkeyChgBtn.Click
         '変更前にホットキー取り消し

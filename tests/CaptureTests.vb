@@ -43,6 +43,12 @@ Public Class CaptureTests
         Next
         Assert.Equal("4", f.SaveSeq.Text)
         Assert.Equal("4", StoredSeq())
+        ' An emptied counter counts as 0.
+        f.SaveSeq.Text = ""
+        f.OkBtn.PerformClick()
+        UI.Capture(f, "Print")
+        Assert.True(IO.File.Exists(Shot(day, "0000", ".jpg")))
+        Assert.Equal("1", f.SaveSeq.Text)
     End Sub
 
     ' An existing file: the question (Yes overwrites, No keeps it), or a silent overwrite; the

@@ -96,7 +96,8 @@ Public Class SettingsTests
         Assert.Equal(1, Captures("Print"))
     End Sub
 
-    ' Cancel and the close box drop the edits and hide; after a change of keys the stored ones are back.
+    ' Cancel and the close box drop the edits and hide; after a change of keys the stored ones are back
+    ' and work.
     <Fact>
     Public Sub CancelAndCloseDropEdits()
         f.DefaultFolderName.Text = "kept"
@@ -118,6 +119,12 @@ Public Class SettingsTests
         f.CancelBtn.PerformClick()
         Assert.True(f.HK1Rdaio1.Checked)
         Assert.Equal(1, Captures("F9", "Print"))
+        f.OpenSetting.PerformClick()
+        f.HotkeyChgBtn.PerformClick()
+        f.Close()
+        ' No window manager: the X focus goes nowhere when the window hides, so the root takes it back.
+        UI.Press("search --maxdepth 0 --name """" windowfocus")
+        Assert.Equal(1, Captures("Print"))
     End Sub
 
     ' The folder picked in the dialog lands in the folder path.

@@ -2,8 +2,8 @@ Imports Microsoft.Win32
 
 Public Class StartTests
 
-    ' First start: defaults and change mode; after OK a later start reads the settings back and its
-    ' hotkey reaches the form.
+    ' First start: defaults and change mode; closed, its hotkeys work and the defaults stay; after OK a
+    ' later start reads the settings back and its hotkey reaches the form.
     <Fact>
     Public Sub FirstAndLaterStart()
         Dim pictures As String = Environment.GetFolderPath(Environment.SpecialFolder.MyPictures)
@@ -17,6 +17,12 @@ Public Class StartTests
         Assert.Equal(FormWindowState.Normal, f.WindowState)
         Assert.True(f.GroupBox1.Enabled AndAlso f.GroupBox2.Enabled AndAlso f.GroupBox3.Enabled AndAlso f.GroupBox4.Enabled)
         Assert.True(f.NotifyIcon1.Visible)
+        f.Close()
+        UI.Capture(f, "Print")
+        f.OpenSetting.PerformClick()
+        f.Close()
+        Assert.Equal(pictures, f.DefaultFolderPath.Text)
+        f.OpenSetting.PerformClick()
         f.SaveSeq.Text = "5"
         f.OkBtn.PerformClick()
         Assert.False(f.Visible)
