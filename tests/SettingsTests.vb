@@ -122,8 +122,7 @@ Public Class SettingsTests
         f.OpenSetting.PerformClick()
         f.HotkeyChgBtn.PerformClick()
         f.Close()
-        ' No window manager: the X focus goes nowhere when the window hides, so the root takes it back.
-        UI.Press("search --maxdepth 0 --name """" windowfocus")
+        UI.FocusRoot()
         Assert.Equal(1, Captures("Print"))
     End Sub
 

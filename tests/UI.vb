@@ -23,8 +23,14 @@ Module UI
         ' Mono's finalizer would otherwise reach the X display after it is gone.
         f.NotifyIcon1.Dispose()
         f.Dispose()
-        ' The X focus that xdotool gave a window goes nowhere when it closes (no window manager
-        ' here), and every key with it, so the root window takes it back.
+        FocusRoot()
+    End Sub
+
+    ''' <summary>
+    ''' The X focus of a window goes nowhere when it closes or hides (no window manager here), and
+    ''' every key with it, so the root window takes it back.
+    ''' </summary>
+    Sub FocusRoot()
         Press("search --maxdepth 0 --name """" windowfocus")
     End Sub
 
