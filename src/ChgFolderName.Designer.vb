@@ -27,7 +27,7 @@ Partial Class ChgFolderName
         Me.Label1 = New System.Windows.Forms.Label()
         Me.OkBtn = New System.Windows.Forms.Button()
         Me.CancelBtn = New System.Windows.Forms.Button()
-        Me.SeqRestFlag = New System.Windows.Forms.CheckBox()
+        Me.SeqResetFlag = New System.Windows.Forms.CheckBox()
         Me.SuspendLayout()
         '
         'DefaultFolderName
@@ -53,13 +53,13 @@ Partial Class ChgFolderName
         Me.CancelBtn.Name = "CancelBtn"
         Me.CancelBtn.UseVisualStyleBackColor = True
         '
-        'SeqRestFlag
+        'SeqResetFlag
         '
-        resources.ApplyResources(Me.SeqRestFlag, "SeqRestFlag")
-        Me.SeqRestFlag.Checked = True
-        Me.SeqRestFlag.CheckState = System.Windows.Forms.CheckState.Checked
-        Me.SeqRestFlag.Name = "SeqRestFlag"
-        Me.SeqRestFlag.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.SeqResetFlag, "SeqResetFlag")
+        Me.SeqResetFlag.Checked = True
+        Me.SeqResetFlag.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.SeqResetFlag.Name = "SeqResetFlag"
+        Me.SeqResetFlag.UseVisualStyleBackColor = True
         '
         'ChgFolderName
         '
@@ -68,7 +68,7 @@ Partial Class ChgFolderName
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.CancelBtn
         Me.ControlBox = False
-        Me.Controls.Add(Me.SeqRestFlag)
+        Me.Controls.Add(Me.SeqResetFlag)
         Me.Controls.Add(Me.CancelBtn)
         Me.Controls.Add(Me.OkBtn)
         Me.Controls.Add(Me.DefaultFolderName)
@@ -85,5 +85,5 @@ Partial Class ChgFolderName
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents OkBtn As System.Windows.Forms.Button
     Friend WithEvents CancelBtn As System.Windows.Forms.Button
-    Friend WithEvents SeqRestFlag As System.Windows.Forms.CheckBox
+    Friend WithEvents SeqResetFlag As System.Windows.Forms.CheckBox
 End Class

@@ -18,7 +18,7 @@ Public Class ChgFolderName
 				Settings.SettingsInstance.DefaultFolderName.Text = DefaultFolderName.Text
 
 		' Sequence Reset Flag
-				Select Case SeqRestFlag.Checked
+				Select Case SeqResetFlag.Checked
 				' RestFlg is True, so the sequence is reset to 1 only when the box is checked;
 				' unchecked keeps the current number.
 				Case RestFlg
@@ -47,18 +47,18 @@ Public Class ChgFolderName
 		' Any other state, such as Indeterminate, keeps the designer default of checked.
 		Select Case InitializeSeqResetChk
 		Case CheckState.Unchecked
-			SeqRestFlag.Checked = False
+			SeqResetFlag.Checked = False
 		Case CheckState.Checked
-			SeqRestFlag.Checked = True
+			SeqResetFlag.Checked = True
 		End Select
 
         '  Get "auto-numbering" enable flags
 		Dim AutoNumFlag As CheckState = Settings.SettingsInstance.AutoNumber.CheckState
 		Select Case AutoNumFlag
 		Case CheckState.Unchecked
-			SeqRestFlag.Enabled = True
+			SeqResetFlag.Enabled = True
 		Case CheckState.Checked
-			SeqRestFlag.Enabled = False
+			SeqResetFlag.Enabled = False
 		End Select
 	End Sub
 

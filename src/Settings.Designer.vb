@@ -56,24 +56,24 @@ Partial Class Settings
         Me.CustomHotKey4 = New System.Windows.Forms.TextBox()
         Me.SeqResetDefaultCheck = New System.Windows.Forms.CheckBox()
         Me.DefaultNotifSound = New System.Windows.Forms.CheckBox()
-        Me.HK1Rdaio2 = New System.Windows.Forms.RadioButton()
-        Me.HK2Rdaio2 = New System.Windows.Forms.RadioButton()
-        Me.HK3Rdaio2 = New System.Windows.Forms.RadioButton()
-        Me.HK4Rdaio2 = New System.Windows.Forms.RadioButton()
+        Me.HK1Radio2 = New System.Windows.Forms.RadioButton()
+        Me.HK2Radio2 = New System.Windows.Forms.RadioButton()
+        Me.HK3Radio2 = New System.Windows.Forms.RadioButton()
+        Me.HK4Radio2 = New System.Windows.Forms.RadioButton()
         Me.DefaultAddFolderName = New System.Windows.Forms.CheckBox()
         Me.CBCopyCheck = New System.Windows.Forms.CheckBox()
         Me.AutoNumber = New System.Windows.Forms.CheckBox()
         Me.CBIncCursor = New System.Windows.Forms.CheckBox()
         Me.Label7 = New System.Windows.Forms.Label()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
-        Me.HK1Rdaio1 = New System.Windows.Forms.RadioButton()
+        Me.HK1Radio1 = New System.Windows.Forms.RadioButton()
         Me.GroupBox2 = New System.Windows.Forms.GroupBox()
-        Me.HK2Rdaio1 = New System.Windows.Forms.RadioButton()
+        Me.HK2Radio1 = New System.Windows.Forms.RadioButton()
         Me.GroupBox3 = New System.Windows.Forms.GroupBox()
-        Me.HK3Rdaio1 = New System.Windows.Forms.RadioButton()
+        Me.HK3Radio1 = New System.Windows.Forms.RadioButton()
         Me.HotkeyChgBtn = New System.Windows.Forms.Button()
         Me.GroupBox4 = New System.Windows.Forms.GroupBox()
-        Me.HK4Rdaio1 = New System.Windows.Forms.RadioButton()
+        Me.HK4Radio1 = New System.Windows.Forms.RadioButton()
         Me.GroupBox5 = New System.Windows.Forms.GroupBox()
         Me.TaskContextMenu.SuspendLayout()
         Me.GroupBox1.SuspendLayout()
@@ -274,33 +274,33 @@ Partial Class Settings
         Me.ToolTip.SetToolTip(Me.DefaultNotifSound, resources.GetString("DefaultNotifSound.ToolTip"))
         Me.DefaultNotifSound.UseVisualStyleBackColor = True
         '
-        'HK1Rdaio2
+        'HK1Radio2
         '
-        resources.ApplyResources(Me.HK1Rdaio2, "HK1Rdaio2")
-        Me.HK1Rdaio2.Name = "HK1Rdaio2"
-        Me.ToolTip.SetToolTip(Me.HK1Rdaio2, resources.GetString("HK1Rdaio2.ToolTip"))
-        Me.HK1Rdaio2.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.HK1Radio2, "HK1Radio2")
+        Me.HK1Radio2.Name = "HK1Radio2"
+        Me.ToolTip.SetToolTip(Me.HK1Radio2, resources.GetString("HK1Radio2.ToolTip"))
+        Me.HK1Radio2.UseVisualStyleBackColor = True
         '
-        'HK2Rdaio2
+        'HK2Radio2
         '
-        resources.ApplyResources(Me.HK2Rdaio2, "HK2Rdaio2")
-        Me.HK2Rdaio2.Name = "HK2Rdaio2"
-        Me.ToolTip.SetToolTip(Me.HK2Rdaio2, resources.GetString("HK2Rdaio2.ToolTip"))
-        Me.HK2Rdaio2.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.HK2Radio2, "HK2Radio2")
+        Me.HK2Radio2.Name = "HK2Radio2"
+        Me.ToolTip.SetToolTip(Me.HK2Radio2, resources.GetString("HK2Radio2.ToolTip"))
+        Me.HK2Radio2.UseVisualStyleBackColor = True
         '
-        'HK3Rdaio2
+        'HK3Radio2
         '
-        resources.ApplyResources(Me.HK3Rdaio2, "HK3Rdaio2")
-        Me.HK3Rdaio2.Name = "HK3Rdaio2"
-        Me.ToolTip.SetToolTip(Me.HK3Rdaio2, resources.GetString("HK3Rdaio2.ToolTip"))
-        Me.HK3Rdaio2.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.HK3Radio2, "HK3Radio2")
+        Me.HK3Radio2.Name = "HK3Radio2"
+        Me.ToolTip.SetToolTip(Me.HK3Radio2, resources.GetString("HK3Radio2.ToolTip"))
+        Me.HK3Radio2.UseVisualStyleBackColor = True
         '
-        'HK4Rdaio2
+        'HK4Radio2
         '
-        resources.ApplyResources(Me.HK4Rdaio2, "HK4Rdaio2")
-        Me.HK4Rdaio2.Name = "HK4Rdaio2"
-        Me.ToolTip.SetToolTip(Me.HK4Rdaio2, resources.GetString("HK4Rdaio2.ToolTip"))
-        Me.HK4Rdaio2.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.HK4Radio2, "HK4Radio2")
+        Me.HK4Radio2.Name = "HK4Radio2"
+        Me.ToolTip.SetToolTip(Me.HK4Radio2, resources.GetString("HK4Radio2.ToolTip"))
+        Me.HK4Radio2.UseVisualStyleBackColor = True
         '
         'DefaultAddFolderName
         '
@@ -340,53 +340,53 @@ Partial Class Settings
         'GroupBox1
         '
         Me.GroupBox1.Controls.Add(Me.CustomHotKey1)
-        Me.GroupBox1.Controls.Add(Me.HK1Rdaio2)
-        Me.GroupBox1.Controls.Add(Me.HK1Rdaio1)
+        Me.GroupBox1.Controls.Add(Me.HK1Radio2)
+        Me.GroupBox1.Controls.Add(Me.HK1Radio1)
         resources.ApplyResources(Me.GroupBox1, "GroupBox1")
         Me.GroupBox1.Name = "GroupBox1"
         Me.GroupBox1.TabStop = False
         '
-        'HK1Rdaio1
+        'HK1Radio1
         '
-        resources.ApplyResources(Me.HK1Rdaio1, "HK1Rdaio1")
-        Me.HK1Rdaio1.Checked = True
-        Me.HK1Rdaio1.Name = "HK1Rdaio1"
-        Me.HK1Rdaio1.TabStop = True
-        Me.HK1Rdaio1.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.HK1Radio1, "HK1Radio1")
+        Me.HK1Radio1.Checked = True
+        Me.HK1Radio1.Name = "HK1Radio1"
+        Me.HK1Radio1.TabStop = True
+        Me.HK1Radio1.UseVisualStyleBackColor = True
         '
         'GroupBox2
         '
         Me.GroupBox2.Controls.Add(Me.CustomHotKey2)
-        Me.GroupBox2.Controls.Add(Me.HK2Rdaio2)
-        Me.GroupBox2.Controls.Add(Me.HK2Rdaio1)
+        Me.GroupBox2.Controls.Add(Me.HK2Radio2)
+        Me.GroupBox2.Controls.Add(Me.HK2Radio1)
         resources.ApplyResources(Me.GroupBox2, "GroupBox2")
         Me.GroupBox2.Name = "GroupBox2"
         Me.GroupBox2.TabStop = False
         '
-        'HK2Rdaio1
+        'HK2Radio1
         '
-        resources.ApplyResources(Me.HK2Rdaio1, "HK2Rdaio1")
-        Me.HK2Rdaio1.Checked = True
-        Me.HK2Rdaio1.Name = "HK2Rdaio1"
-        Me.HK2Rdaio1.TabStop = True
-        Me.HK2Rdaio1.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.HK2Radio1, "HK2Radio1")
+        Me.HK2Radio1.Checked = True
+        Me.HK2Radio1.Name = "HK2Radio1"
+        Me.HK2Radio1.TabStop = True
+        Me.HK2Radio1.UseVisualStyleBackColor = True
         '
         'GroupBox3
         '
         Me.GroupBox3.Controls.Add(Me.CustomHotKey3)
-        Me.GroupBox3.Controls.Add(Me.HK3Rdaio2)
-        Me.GroupBox3.Controls.Add(Me.HK3Rdaio1)
+        Me.GroupBox3.Controls.Add(Me.HK3Radio2)
+        Me.GroupBox3.Controls.Add(Me.HK3Radio1)
         resources.ApplyResources(Me.GroupBox3, "GroupBox3")
         Me.GroupBox3.Name = "GroupBox3"
         Me.GroupBox3.TabStop = False
         '
-        'HK3Rdaio1
+        'HK3Radio1
         '
-        resources.ApplyResources(Me.HK3Rdaio1, "HK3Rdaio1")
-        Me.HK3Rdaio1.Checked = True
-        Me.HK3Rdaio1.Name = "HK3Rdaio1"
-        Me.HK3Rdaio1.TabStop = True
-        Me.HK3Rdaio1.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.HK3Radio1, "HK3Radio1")
+        Me.HK3Radio1.Checked = True
+        Me.HK3Radio1.Name = "HK3Radio1"
+        Me.HK3Radio1.TabStop = True
+        Me.HK3Radio1.UseVisualStyleBackColor = True
         '
         'HotkeyChgBtn
         '
@@ -397,19 +397,19 @@ Partial Class Settings
         'GroupBox4
         '
         Me.GroupBox4.Controls.Add(Me.CustomHotKey4)
-        Me.GroupBox4.Controls.Add(Me.HK4Rdaio2)
-        Me.GroupBox4.Controls.Add(Me.HK4Rdaio1)
+        Me.GroupBox4.Controls.Add(Me.HK4Radio2)
+        Me.GroupBox4.Controls.Add(Me.HK4Radio1)
         resources.ApplyResources(Me.GroupBox4, "GroupBox4")
         Me.GroupBox4.Name = "GroupBox4"
         Me.GroupBox4.TabStop = False
         '
-        'HK4Rdaio1
+        'HK4Radio1
         '
-        resources.ApplyResources(Me.HK4Rdaio1, "HK4Rdaio1")
-        Me.HK4Rdaio1.Checked = True
-        Me.HK4Rdaio1.Name = "HK4Rdaio1"
-        Me.HK4Rdaio1.TabStop = True
-        Me.HK4Rdaio1.UseVisualStyleBackColor = True
+        resources.ApplyResources(Me.HK4Radio1, "HK4Radio1")
+        Me.HK4Radio1.Checked = True
+        Me.HK4Radio1.Name = "HK4Radio1"
+        Me.HK4Radio1.TabStop = True
+        Me.HK4Radio1.UseVisualStyleBackColor = True
         '
         'GroupBox5
         '
@@ -502,23 +502,23 @@ Partial Class Settings
     Friend WithEvents DefaultNotifSound As System.Windows.Forms.CheckBox
     Friend WithEvents Label7 As System.Windows.Forms.Label
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
-    Friend WithEvents HK1Rdaio2 As System.Windows.Forms.RadioButton
-    Friend WithEvents HK1Rdaio1 As System.Windows.Forms.RadioButton
+    Friend WithEvents HK1Radio2 As System.Windows.Forms.RadioButton
+    Friend WithEvents HK1Radio1 As System.Windows.Forms.RadioButton
     Friend WithEvents CustomHotKey1 As System.Windows.Forms.TextBox
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
     Friend WithEvents CustomHotKey2 As System.Windows.Forms.TextBox
-    Friend WithEvents HK2Rdaio2 As System.Windows.Forms.RadioButton
-    Friend WithEvents HK2Rdaio1 As System.Windows.Forms.RadioButton
+    Friend WithEvents HK2Radio2 As System.Windows.Forms.RadioButton
+    Friend WithEvents HK2Radio1 As System.Windows.Forms.RadioButton
     Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
     Friend WithEvents CustomHotKey3 As System.Windows.Forms.TextBox
-    Friend WithEvents HK3Rdaio2 As System.Windows.Forms.RadioButton
-    Friend WithEvents HK3Rdaio1 As System.Windows.Forms.RadioButton
+    Friend WithEvents HK3Radio2 As System.Windows.Forms.RadioButton
+    Friend WithEvents HK3Radio1 As System.Windows.Forms.RadioButton
     Friend WithEvents HotkeyChgBtn As System.Windows.Forms.Button
     Friend WithEvents OverwriteFlag As System.Windows.Forms.CheckBox
     Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
     Friend WithEvents CustomHotKey4 As System.Windows.Forms.TextBox
-    Friend WithEvents HK4Rdaio2 As System.Windows.Forms.RadioButton
-    Friend WithEvents HK4Rdaio1 As System.Windows.Forms.RadioButton
+    Friend WithEvents HK4Radio2 As System.Windows.Forms.RadioButton
+    Friend WithEvents HK4Radio1 As System.Windows.Forms.RadioButton
     Friend WithEvents DefaultAddFolderName As System.Windows.Forms.CheckBox
     Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
     Friend WithEvents SeqResetDefaultCheck As System.Windows.Forms.CheckBox

@@ -833,13 +833,13 @@ Public Class Settings
 
             'ファンクションキー―１
             Dim CustomHot1 As String = rkLoad.GetValue("CustomHot1", 0)
-            ' The radio buttons are set before the text box on purpose. Unchecking HK1Rdaio1 runs
+            ' The radio buttons are set before the text box on purpose. Unchecking HK1Radio1 runs
             ' its CheckedChanged handler, which clears CustomHotKey1, so the stored string has to
             ' be written afterwards or it is wiped.
             Select Case CustomHot1
                 Case 0
-                    HK1Rdaio1.Checked = True
-                    HK1Rdaio2.Checked = False
+                    HK1Radio1.Checked = True
+                    HK1Radio2.Checked = False
                     CustomHot1Str = Nothing
                     CustomHotKey1.Text = Nothing
                     ' The key pair is read in both branches. The second GetValue argument is this
@@ -847,8 +847,8 @@ Public Class Settings
                     CustomHot1ApKey = rkLoad.GetValue("CustomHot1ApKey", 0)
                     CustomHot1SubKey = rkLoad.GetValue("CustomHot1SubKey", Keys.Snapshot)
                 Case 1
-                    HK1Rdaio1.Checked = False
-                    HK1Rdaio2.Checked = True
+                    HK1Radio1.Checked = False
+                    HK1Radio2.Checked = True
                     CustomHotKey1.Enabled = True
                     CustomHot1Str = rkLoad.GetValue("CustomHot1Str", "")
                     CustomHotKey1.Text = CustomHot1Str
@@ -860,16 +860,16 @@ Public Class Settings
             Dim CustomHot2 As String = rkLoad.GetValue("CustomHot2", 0)
             Select Case CustomHot2
                 Case 0
-                    HK2Rdaio1.Checked = True
-                    HK2Rdaio2.Checked = False
+                    HK2Radio1.Checked = True
+                    HK2Radio2.Checked = False
                     CustomHot2Str = Nothing
                     CustomHotKey2.Text = Nothing
                     CustomHotKey2.Enabled = False
                     CustomHot2ApKey = rkLoad.GetValue("CustomHot2ApKey", 1)
                     CustomHot2SubKey = rkLoad.GetValue("CustomHot2SubKey", Keys.Snapshot)
                 Case 1
-                    HK2Rdaio1.Checked = False
-                    HK2Rdaio2.Checked = True
+                    HK2Radio1.Checked = False
+                    HK2Radio2.Checked = True
                     CustomHotKey2.Enabled = True
                     CustomHot2Str = rkLoad.GetValue("CustomHot2Str", "")
                     CustomHotKey2.Text = CustomHot2Str
@@ -881,15 +881,15 @@ Public Class Settings
             Dim CustomHot3 As String = rkLoad.GetValue("CustomHot3", 0)
             Select Case CustomHot3
                 Case 0
-                    HK3Rdaio1.Checked = True
-                    HK3Rdaio2.Checked = False
+                    HK3Radio1.Checked = True
+                    HK3Radio2.Checked = False
                     CustomHot3Str = Nothing
                     CustomHotKey3.Text = Nothing
                     CustomHot3ApKey = rkLoad.GetValue("CustomHot3ApKey", 2)
                     CustomHot3SubKey = rkLoad.GetValue("CustomHot3SubKey", Keys.Snapshot)
                 Case 1
-                    HK3Rdaio1.Checked = False
-                    HK3Rdaio2.Checked = True
+                    HK3Radio1.Checked = False
+                    HK3Radio2.Checked = True
                     CustomHotKey3.Enabled = True
                     CustomHot3Str = rkLoad.GetValue("CustomHot3Str", "")
                     CustomHotKey3.Text = CustomHot3Str
@@ -901,15 +901,15 @@ Public Class Settings
             Dim CustomHot4 As String = rkLoad.GetValue("CustomHot4", 0)
             Select Case CustomHot4
                 Case 0
-                    HK4Rdaio1.Checked = True
-                    HK4Rdaio2.Checked = False
+                    HK4Radio1.Checked = True
+                    HK4Radio2.Checked = False
                     CustomHot4Str = Nothing
                     CustomHotKey4.Text = Nothing
                     CustomHot4ApKey = rkLoad.GetValue("CustomHot4ApKey", 4)
                     CustomHot4SubKey = rkLoad.GetValue("CustomHot4SubKey", Keys.Snapshot)
                 Case 1
-                    HK4Rdaio1.Checked = False
-                    HK4Rdaio2.Checked = True
+                    HK4Radio1.Checked = False
+                    HK4Radio2.Checked = True
                     CustomHotKey4.Enabled = True
                     CustomHot4Str = rkLoad.GetValue("CustomHot4Str", "")
                     CustomHotKey4.Text = CustomHot4Str
@@ -1030,7 +1030,7 @@ Public Class Settings
         End Select
 
         'ホットキー１カスタムの設定
-        Select Case HK1Rdaio1.Checked
+        Select Case HK1Radio1.Checked
             Case False
                 rkSave.SetValue("CustomHot1", 1)
                 rkSave.SetValue("CustomHot1Str", CustomHotKey1.Text)
@@ -1046,7 +1046,7 @@ Public Class Settings
         End Select
 
         'ホットキー2カスタムの設定
-        Select Case HK2Rdaio1.Checked
+        Select Case HK2Radio1.Checked
             Case False
                 rkSave.SetValue("CustomHot2", 1)
                 rkSave.SetValue("CustomHot2Str", CustomHotKey2.Text)
@@ -1060,7 +1060,7 @@ Public Class Settings
         End Select
 
         'ホットキー3カスタムの設定
-        Select Case HK3Rdaio1.Checked
+        Select Case HK3Radio1.Checked
             Case False
                 rkSave.SetValue("CustomHot3", 1)
                 rkSave.SetValue("CustomHot3Str", CustomHotKey3.Text)
@@ -1074,7 +1074,7 @@ Public Class Settings
         End Select
 
         'ホットキー4カスタムの設定
-        Select Case HK4Rdaio1.Checked
+        Select Case HK4Radio1.Checked
             Case False
                 rkSave.SetValue("CustomHot4", 1)
                 rkSave.SetValue("CustomHot4Str", CustomHotKey4.Text)
@@ -1176,8 +1176,8 @@ Public Class Settings
     ''' </summary>
     Private Sub CustomHotKey1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles CustomHotKey1.LostFocus
         If CustomHotKey1.Text = Nothing Then
-            HK1Rdaio2.Checked = False
-            HK1Rdaio1.Checked = True
+            HK1Radio2.Checked = False
+            HK1Radio1.Checked = True
             CustomHot1ApKey = 0
             CustomHot1SubKey = 44 'デフォルト設定
             CustomHotKey1.Enabled = False
@@ -1186,8 +1186,8 @@ Public Class Settings
     End Sub
     Private Sub CustomHotKey2_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles CustomHotKey2.LostFocus
         If CustomHotKey2.Text = Nothing Then
-            HK2Rdaio2.Checked = False
-            HK2Rdaio1.Checked = True
+            HK2Radio2.Checked = False
+            HK2Radio1.Checked = True
             CustomHot2ApKey = 1
             CustomHot2SubKey = 44 'デフォルト設定
             CustomHotKey2.Enabled = False
@@ -1196,8 +1196,8 @@ Public Class Settings
     End Sub
     Private Sub CustomHotKey3_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles CustomHotKey3.LostFocus
         If CustomHotKey3.Text = Nothing Then
-            HK3Rdaio2.Checked = False
-            HK3Rdaio1.Checked = True
+            HK3Radio2.Checked = False
+            HK3Radio1.Checked = True
             CustomHot3ApKey = 2
             CustomHot3SubKey = 44 'デフォルト設定
             CustomHotKey3.Enabled = False
@@ -1207,8 +1207,8 @@ Public Class Settings
 
     Private Sub CustomHotKey4_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles CustomHotKey4.LostFocus
         If CustomHotKey4.Text = Nothing Then
-            HK4Rdaio2.Checked = False
-            HK4Rdaio1.Checked = True
+            HK4Radio2.Checked = False
+            HK4Radio1.Checked = True
             CustomHot4ApKey = 4
             CustomHot4SubKey = 44 'デフォルト設定
             CustomHotKey4.Enabled = False
@@ -1315,10 +1315,7 @@ Public Class Settings
         End If
 
     End Sub
-    ''' <summary>
-    ''' Named KeyDown but handles KeyUp, like the handlers for hotkeys 1 and 2.
-    ''' </summary>
-    Private Sub CustomHotKey3_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CustomHotKey3.KeyUp
+    Private Sub CustomHotKey3_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CustomHotKey3.KeyUp
 
         Dim HotKeyStr As String = ""
         If Not (e.KeyData = Keys.Control _
@@ -1366,7 +1363,7 @@ Public Class Settings
 
     End Sub
 
-    Private Sub CustomHotKey4_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CustomHotKey4.KeyUp
+    Private Sub CustomHotKey4_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CustomHotKey4.KeyUp
 
         Dim HotKeyStr As String = ""
         If Not (e.KeyData = Keys.Control _
@@ -1416,26 +1413,26 @@ Public Class Settings
 
 
     ''' <summary>
-    ''' CheckedChanged fires on both check and uncheck, so this also runs when HK1Rdaio2 is cleared.
+    ''' CheckedChanged fires on both check and uncheck, so this also runs when HK1Radio2 is cleared.
     ''' </summary>
-    Private Sub HK1Rdaio2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HK1Rdaio2.CheckedChanged
+    Private Sub HK1Radio2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HK1Radio2.CheckedChanged
         'ホットキーの設定を可能にする
         CustomHotKey1.Enabled = True
         CustomHotKey1.Focus()
     End Sub
 
-    Private Sub HK2Rdaio2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HK2Rdaio2.CheckedChanged
+    Private Sub HK2Radio2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HK2Radio2.CheckedChanged
         'ホットキーの設定を可能にする
         CustomHotKey2.Enabled = True
         CustomHotKey2.Focus()
     End Sub
-    Private Sub HK3Rdaio2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HK3Rdaio2.CheckedChanged
+    Private Sub HK3Radio2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HK3Radio2.CheckedChanged
         'ホットキーの設定を可能にする
         CustomHotKey3.Enabled = True
         CustomHotKey3.Focus()
     End Sub
 
-    Private Sub HK4Rdaio2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HK4Rdaio2.CheckedChanged
+    Private Sub HK4Radio2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HK4Radio2.CheckedChanged
         'ホットキーの設定を可能にする
         CustomHotKey4.Enabled = True
         CustomHotKey4.Focus()
@@ -1445,23 +1442,23 @@ Public Class Settings
     ''' until LostFocus, LoadRegistry or a new key resets them, though SaveRegistry writes the
     ''' default pair while this radio is checked.
     ''' </summary>
-    Private Sub HK1Rdaio1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HK1Rdaio1.CheckedChanged
+    Private Sub HK1Radio1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HK1Radio1.CheckedChanged
         CustomHotKey1.Text = Nothing
         CustomHotKey1.Enabled = False
     End Sub
 
-    Private Sub HK2Rdaio1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HK2Rdaio1.CheckedChanged
+    Private Sub HK2Radio1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HK2Radio1.CheckedChanged
         CustomHotKey2.Text = Nothing
         CustomHotKey2.Enabled = False
     End Sub
 
-    Private Sub HK3Rdaio1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HK3Rdaio1.CheckedChanged
+    Private Sub HK3Radio1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HK3Radio1.CheckedChanged
         CustomHotKey3.Text = Nothing
         CustomHotKey3.Enabled = False
     End Sub
 
 
-    Private Sub HK4Rdaio1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HK4Rdaio1.CheckedChanged
+    Private Sub HK4Radio1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HK4Radio1.CheckedChanged
         CustomHotKey4.Text = Nothing
         CustomHotKey4.Enabled = False
     End Sub

@@ -57,8 +57,8 @@ Public Class SettingsTests
     ' OK and Accept: each check fails in its turn, with its message, and nothing is saved.
     <Fact>
     Public Sub ChecksFailInOrder()
-        Record(f.HK1Rdaio2, f.CustomHotKey1, "F9", "F9")
-        Record(f.HK2Rdaio2, f.CustomHotKey2, "F9", "F9")
+        Record(f.HK1Radio2, f.CustomHotKey1, "F9", "F9")
+        Record(f.HK2Radio2, f.CustomHotKey2, "F9", "F9")
         Dim cases As (Action, String)() = {
             (Sub() f.DefaultFolderName.Text = "%Y", Msg.MsgBoxHotkeyDuplied & vbCrLf & Msg.MsgBoxHotkeyResetting),
             (Sub() f.DefaultFolderPath.Text = folder & "-gone", Msg.MsgBoxNotExistDefaultFolder),
@@ -115,9 +115,9 @@ Public Class SettingsTests
         Assert.False(f.IsDisposed)
         f.OpenSetting.PerformClick()
         f.HotkeyChgBtn.PerformClick()
-        Record(f.HK1Rdaio2, f.CustomHotKey1, "F9", "F9")
+        Record(f.HK1Radio2, f.CustomHotKey1, "F9", "F9")
         f.CancelBtn.PerformClick()
-        Assert.True(f.HK1Rdaio1.Checked)
+        Assert.True(f.HK1Radio1.Checked)
         Assert.Equal(1, Captures("F9", "Print"))
         f.OpenSetting.PerformClick()
         f.HotkeyChgBtn.PerformClick()
@@ -143,19 +143,19 @@ Public Class SettingsTests
         f.OpenSetting.PerformClick()
         f.HotkeyChgBtn.PerformClick()
         Assert.True(f.GroupBox1.Enabled AndAlso f.GroupBox4.Enabled)
-        Record(f.HK1Rdaio2, f.CustomHotKey1, "keydown alt key F9 keyup alt", "Alt + F9")
-        Record(f.HK1Rdaio2, f.CustomHotKey1, "keydown ctrl key F9 keyup ctrl", "Control + F9")
-        Record(f.HK1Rdaio2, f.CustomHotKey1, "keydown shift key F9 keyup shift", "Shift + F9")
-        Record(f.HK1Rdaio2, f.CustomHotKey1, "F8", "F8")
+        Record(f.HK1Radio2, f.CustomHotKey1, "keydown alt key F9 keyup alt", "Alt + F9")
+        Record(f.HK1Radio2, f.CustomHotKey1, "keydown ctrl key F9 keyup ctrl", "Control + F9")
+        Record(f.HK1Radio2, f.CustomHotKey1, "keydown shift key F9 keyup shift", "Shift + F9")
+        Record(f.HK1Radio2, f.CustomHotKey1, "F8", "F8")
         Type("shift")
         Wait()
         Assert.Equal("F8", f.CustomHotKey1.Text)
-        Record(f.HK3Rdaio2, f.CustomHotKey3, "F7", "F7")
-        f.HK3Rdaio1.PerformClick()
+        Record(f.HK3Radio2, f.CustomHotKey3, "F7", "F7")
+        f.HK3Radio1.PerformClick()
         Assert.Equal("", f.CustomHotKey3.Text)
-        f.HK2Rdaio2.PerformClick()
+        f.HK2Radio2.PerformClick()
         f.DefaultFolderName.Focus()
-        UI.Pump(Function() f.HK2Rdaio1.Checked)
+        UI.Pump(Function() f.HK2Radio1.Checked)
         Assert.False(f.CustomHotKey2.Enabled)
         f.OkBtn.PerformClick()
         Assert.Equal("F8", Stored("CustomHot1Str"))
@@ -190,8 +190,8 @@ Public Class SettingsTests
         f.OkBtn.PerformClick()
         Dim d As ChgFolderName = OpenDialog(Of ChgFolderName)("ctrl+Print")
         Assert.Equal("before", d.DefaultFolderName.Text)
-        Assert.False(d.SeqRestFlag.Checked)
-        Assert.True(d.SeqRestFlag.Enabled)
+        Assert.False(d.SeqResetFlag.Checked)
+        Assert.True(d.SeqResetFlag.Enabled)
         d.DefaultFolderName.Text = ""
         Assert.Equal(Msg.MsgBoxNotFoldername, Click(d.OkBtn))
         d.DefaultFolderName.Text = "a/b"
@@ -200,14 +200,14 @@ Public Class SettingsTests
         Assert.False(d.Visible)
         Assert.Equal("before", f.DefaultFolderName.Text)
         d = OpenDialog(Of ChgFolderName)("ctrl+Print")
-        d.SeqRestFlag.Checked = True
+        d.SeqResetFlag.Checked = True
         d.DefaultFolderName.Text = "after"
         d.OkBtn.PerformClick()
         Assert.Equal("after", Stored("DefaultFolderName"))
         Assert.Equal("1", Stored("LastSeq"))
         f.AutoNumber.Checked = True
         d = OpenDialog(Of ChgFolderName)("ctrl+Print")
-        Assert.False(d.SeqRestFlag.Enabled)
+        Assert.False(d.SeqResetFlag.Enabled)
         d.CancelBtn.PerformClick()
     End Sub
 
