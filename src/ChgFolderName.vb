@@ -4,9 +4,6 @@ Public Class ChgFolderName
 
 	Private Sub OkBtn_Click(sender As Object, e As EventArgs) Handles OkBtn.Click
 
-		' check(define)flag
-		Dim RestFlg As Boolean = True
-
         ' validate foldername
 		If DefaultFolderName.Text = "" Then
 			MsgBox(My.Resources.MsgBoxRes.MsgBoxNotFoldername, MsgBoxStyle.Critical)
@@ -19,9 +16,9 @@ Public Class ChgFolderName
 
 		' Sequence Reset Flag
 				Select Case SeqResetFlag.Checked
-				' RestFlg is True, so the sequence is reset to 1 only when the box is checked;
+				' The sequence is reset to 1 only when the box is checked;
 				' unchecked keeps the current number.
-				Case RestFlg
+				Case True
 					Settings.SettingsInstance.SaveSeq.Text = 1
 				End Select
 
@@ -39,13 +36,11 @@ Public Class ChgFolderName
 	Private Sub ChgFolderName_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         ' Initialize the value to be displayed in the textbox
-		Dim InitializeStr As String = Settings.SettingsInstance.DefaultFolderName.Text
-		DefaultFolderName.Text = InitializeStr
+		DefaultFolderName.Text = Settings.SettingsInstance.DefaultFolderName.Text
 
         '  Get-"Sequence Reset Flag" of a value
-		Dim InitializeSeqResetChk As CheckState = Settings.SettingsInstance.SeqResetDefaultCheck.CheckState
 		' Any other state, such as Indeterminate, keeps the designer default of checked.
-		Select Case InitializeSeqResetChk
+		Select Case Settings.SettingsInstance.SeqResetDefaultCheck.CheckState
 		Case CheckState.Unchecked
 			SeqResetFlag.Checked = False
 		Case CheckState.Checked
@@ -53,8 +48,7 @@ Public Class ChgFolderName
 		End Select
 
         '  Get "auto-numbering" enable flags
-		Dim AutoNumFlag As CheckState = Settings.SettingsInstance.AutoNumber.CheckState
-		Select Case AutoNumFlag
+		Select Case Settings.SettingsInstance.AutoNumber.CheckState
 		Case CheckState.Unchecked
 			SeqResetFlag.Enabled = True
 		Case CheckState.Checked

@@ -230,11 +230,11 @@ Public Class Settings
                         If OverwriteFlag.CheckState = CheckState.Checked Then
                             'すでに存在する場合の処理  
                             '例 上書き確認
-                            Dim e As MsgBoxResult = MsgBox(My.Resources.MsgBoxRes.MsgBoxOverwrite1 & vbCrLf & My.Resources.MsgBoxRes.MsgBoxOverwrite2, MsgBoxStyle.YesNo)
+                            Dim r As MsgBoxResult = MsgBox(My.Resources.MsgBoxRes.MsgBoxOverwrite1 & vbCrLf & My.Resources.MsgBoxRes.MsgBoxOverwrite2, MsgBoxStyle.YesNo)
                             ' With No, the existing file is kept and the image discarded. The
                             ' counter still advances, so the next capture targets the next number
                             ' instead of asking about the same file again.
-                            Select Case e
+                            Select Case r
                                 Case MsgBoxResult.Yes
                                     img.Save(path, imgtype)
                                     ' At 9999 or above the counter goes back to 1, otherwise it
@@ -929,7 +929,7 @@ Public Class Settings
             '失敗した場合初期値を入れる
             DefaultImageType.Text = "PNG"
             SaveSeq.Text = 1
-            DefaultFolderPath.Text = Environment.GetFolderPath((Environment.SpecialFolder.MyPictures))
+            DefaultFolderPath.Text = Environment.GetFolderPath(Environment.SpecialFolder.MyPictures)
             DefaultFolderName.Text = "%Y%M%D"
             DefaultFileAddString.Text = "####"
             'ホットキーの設定を可能にする
@@ -953,7 +953,6 @@ Public Class Settings
     ''' </summary>
     Public Function SaveRegistry() As Integer
         'レジストリの保存
-        Dim strRetVal As Boolean = True
         ' レジストリキーを開く
         Dim rkSave As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\FreeScreenshot")
         'デフォルトフォルダパス
@@ -1036,10 +1035,10 @@ Public Class Settings
                 rkSave.SetValue("CustomHot1Str", CustomHotKey1.Text)
                 rkSave.SetValue("CustomHot1ApKey", CustomHot1ApKey)
                 rkSave.SetValue("CustomHot1SubKey", CustomHot1SubKey)
-            ' strRetVal is always True, so this is the default-key branch. It writes the fixed
+            ' True is the default-key branch. It writes the fixed
             ' default pair whatever CustomHot1ApKey and CustomHot1SubKey hold in memory, and
             ' leaves any earlier CustomHot1Str value in place.
-            Case strRetVal
+            Case True
                 rkSave.SetValue("CustomHot1", 0)
                 rkSave.SetValue("CustomHot1ApKey", 0)
                 rkSave.SetValue("CustomHot1SubKey", 44) 'PrtSc
@@ -1052,7 +1051,7 @@ Public Class Settings
                 rkSave.SetValue("CustomHot2Str", CustomHotKey2.Text)
                 rkSave.SetValue("CustomHot2ApKey", CustomHot2ApKey)
                 rkSave.SetValue("CustomHot2SubKey", CustomHot2SubKey)
-            Case strRetVal
+            Case True
                 rkSave.SetValue("CustomHot2", 0)
                 rkSave.SetValue("CustomHot2ApKey", 1) 'Alt
                 rkSave.SetValue("CustomHot2SubKey", 44) 'PrtSc
@@ -1066,7 +1065,7 @@ Public Class Settings
                 rkSave.SetValue("CustomHot3Str", CustomHotKey3.Text)
                 rkSave.SetValue("CustomHot3ApKey", CustomHot3ApKey)
                 rkSave.SetValue("CustomHot3SubKey", CustomHot3SubKey)
-            Case strRetVal
+            Case True
                 rkSave.SetValue("CustomHot3", 0)
                 rkSave.SetValue("CustomHot3ApKey", 2)
                 rkSave.SetValue("CustomHot3SubKey", 44) 'PrtSc
@@ -1080,7 +1079,7 @@ Public Class Settings
                 rkSave.SetValue("CustomHot4Str", CustomHotKey4.Text)
                 rkSave.SetValue("CustomHot4ApKey", CustomHot4ApKey)
                 rkSave.SetValue("CustomHot4SubKey", CustomHot4SubKey)
-            Case strRetVal
+            Case True
                 rkSave.SetValue("CustomHot4", 0)
                 rkSave.SetValue("CustomHot4ApKey", 4)
                 rkSave.SetValue("CustomHot4SubKey", 44) 'PrtSc

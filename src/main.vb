@@ -19,7 +19,7 @@ Public Class main
 			Try
 				'checks whether another thread has ownership
 				hasHandle = onlyMutexOneAllowed.WaitOne(0, False)
-			Catch null As Threading.AbandonedMutexException
+			Catch ex As Threading.AbandonedMutexException
 				'if the other thread is abandoned
 				hasHandle = True
 			End Try
@@ -43,10 +43,10 @@ Public Class main
 
 	End Sub
 
-	Public Shared Function TextValidate(e As String)
+	Public Shared Function TextValidate(name As String)
 		Dim retval As Boolean
 		Dim invalidChars() As Char = Path.GetInvalidFileNameChars()
-		If e.IndexOfAny(invalidChars) < 0 Then
+		If name.IndexOfAny(invalidChars) < 0 Then
 			retval = True
 		Else
 			retval = False
