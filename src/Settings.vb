@@ -188,18 +188,18 @@ Public Class Settings
                         Dim foregroundwindowhandle As IntPtr = GetForegroundWindow()              ' Set reference to "Receive Window"
                         Dim windowRect As New RECT                                                     ' ' Define rectangle to receive screen coordinates----------------------------------------
                         Call GetWindowRect(foregroundwindowhandle, windowRect)
-                        Dim point2 As Point
+                        Dim cursorInBitmap As Point
                         ' Cursor.Position is in screen coordinates, and subtracting the window's
                         ' top-left turns it into bitmap coordinates. A cursor at (500, 300) over a
                         ' window at (100, 50) is drawn at (400, 250).
-                        point2.X = cursorPoint.X - windowRect.left
-                        point2.Y = cursorPoint.Y - windowRect.top
-                        Dim point3 As Rectangle
-                        point3.X = point2.X
-                        point3.Y = point2.Y
+                        cursorInBitmap.X = cursorPoint.X - windowRect.left
+                        cursorInBitmap.Y = cursorPoint.Y - windowRect.top
+                        Dim cursorBounds As Rectangle
+                        cursorBounds.X = cursorInBitmap.X
+                        cursorBounds.Y = cursorInBitmap.Y
                         ' The shape drawn is this form's Cursor, not the shape the pointer shows
                         ' in the captured window.
-                        Me.Cursor.Draw(g, point3)
+                        Me.Cursor.Draw(g, cursorBounds)
                         g.Dispose()
                     End If
 
@@ -300,10 +300,10 @@ Public Class Settings
                         Dim cursorPoint As Point = System.Windows.Forms.Cursor.Position
                         ' The full-screen bitmap starts at screen (0, 0), so the cursor's screen
                         ' coordinates are used unchanged.
-                        Dim point2 As Rectangle
-                        point2.X = cursorPoint.X
-                        point2.Y = cursorPoint.Y
-                        Me.Cursor.Draw(g, point2)
+                        Dim cursorBounds As Rectangle
+                        cursorBounds.X = cursorPoint.X
+                        cursorBounds.Y = cursorPoint.Y
+                        Me.Cursor.Draw(g, cursorBounds)
                         g.Dispose()
                     End If
 
